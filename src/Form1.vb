@@ -96,6 +96,7 @@ Public Class Form1
     Private markertop2 As Integer
     Private culturecode As Integer = 0
     Private rm As New System.Resources.ResourceManager("WindowsApplication2.English", System.Reflection.Assembly.GetExecutingAssembly())
+    Private Declare Function rastill_tiff2pdf Lib "rastill" (ByVal pdfname As String, ByVal n As Integer, ByVal tiffname As String, ByVal m As Integer, ByVal rgb As Integer) As Integer
 
     ''' <summary>
     ''' The command-line file is opened here rather than in Load so the form is already shown. cmd
