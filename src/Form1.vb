@@ -71,6 +71,7 @@ Public Class Form1
     Private rez_x_p, rez_y_p As Integer
     Private ww_p, hh_p As Integer
     Private printedcopies As Integer
+    Private printcopies As Integer
     Private printedpages As Integer
     Private cumprintedpages As Integer
     Private currentthumb As Integer
@@ -557,12 +558,13 @@ Public Class Form1
 
         If GroupBoxThumbnails.Enabled = thumbs_ok And GroupBoxThumbnails.Visible = thumbs_ok And thumbsshown = 1 Then
             ' The marker slot is the page minus the first page shown in the strip, so it runs from
-            ' 0 to 4. A page outside the strip leaves the marker where it was.
-            If pagenr - VScrollBar3.Value = 0 Then marker2.Top = Page1.Top
-            If pagenr - VScrollBar3.Value = 1 Then marker2.Top = Page2.Top
-            If pagenr - VScrollBar3.Value = 2 Then marker2.Top = Page3.Top
-            If pagenr - VScrollBar3.Value = 3 Then marker2.Top = Page4.Top
-            If pagenr - VScrollBar3.Value = 4 Then marker2.Top = Page5.Top
+            ' 0 to 4. A page outside the strip leaves the marker where it was. Slots are found by
+            ' position, since a one-page scroll moves the thumbnails between them.
+            If pagenr - VScrollBar3.Value = 0 Then marker2.Top = p1.Y
+            If pagenr - VScrollBar3.Value = 1 Then marker2.Top = p2.Y
+            If pagenr - VScrollBar3.Value = 2 Then marker2.Top = p3.Y
+            If pagenr - VScrollBar3.Value = 3 Then marker2.Top = p4.Y
+            If pagenr - VScrollBar3.Value = 4 Then marker2.Top = p5.Y
             marker2.Visible = True
         End If
 
@@ -1574,7 +1576,10 @@ ex:
             PrintDialog1.AllowSomePages = True
         End If
 
+        ' PrintPage prints the copies itself, so the printer is asked for one copy of the job.
         If PrintDialog1.ShowDialog = DialogResult.OK Then
+            printcopies = PrintDocument1.PrinterSettings.Copies
+            PrintDocument1.PrinterSettings.Copies = 1
             PrintDocument1.Print()
         End If
 
@@ -1601,7 +1606,7 @@ ex:
         printheight = PrintDocument1.DefaultPageSettings.Bounds.Height
 
 
-        numberofcopies = PrintDocument1.PrinterSettings.Copies
+        numberofcopies = printcopies
         If numberofcopies = 0 Then numberofcopies = 1
 
         If PrintDialog1.PrinterSettings.PrintRange = System.Drawing.Printing.PrintRange.AllPages Then

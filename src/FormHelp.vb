@@ -4,21 +4,20 @@
 Public Class FormHelp
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents TextHelp As System.Windows.Forms.TextBox
+    Friend WithEvents LabelHelp As System.Windows.Forms.Label
 
     Public Sub New()
         MyBase.New()
-        Me.TextHelp = New System.Windows.Forms.TextBox
-        Me.TextHelp.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.TextHelp.Multiline = True
-        Me.TextHelp.ReadOnly = True
-        Me.TextHelp.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.TextHelp.Text = "The viewer opens single and multi-page TIFF files (not LZW compressed), JPEG, PNG and BMP files." & vbCrLf & vbCrLf & _
+        Me.LabelHelp = New System.Windows.Forms.Label
+        Me.LabelHelp.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LabelHelp.Padding = New System.Windows.Forms.Padding(8)
+        Me.LabelHelp.Text = "The viewer opens single and multi-page TIFF files (not LZW compressed), JPEG, PNG and BMP files." & vbCrLf & vbCrLf & _
             "File" & vbCrLf & _
             "  Open (Ctrl+O): choose one or more files; the first by name is shown." & vbCrLf & _
             "  Next file (F5), Prior file (F4): step through the files chosen." & vbCrLf & _
             "  Print (Ctrl+P): print pages at their physical size." & vbCrLf & _
-            "  Save as PDF, E-mail: save the file as PDF, send it with the mail program." & vbCrLf & _
+            "  Save as PDF: not available in this version." & vbCrLf & _
+            "  E-mail: hand the file to the mail program." & vbCrLf & _
             "  The last files opened are listed above Exit." & vbCrLf & vbCrLf & _
             "View" & vbCrLf & _
             "  Rotate 90° (F8), Rotate 270° (F7)" & vbCrLf & _
@@ -32,7 +31,7 @@ Public Class FormHelp
             "Help" & vbCrLf & _
             "  Help (F1), About"
         Me.ClientSize = New System.Drawing.Size(520, 400)
-        Me.Controls.Add(Me.TextHelp)
+        Me.Controls.Add(Me.LabelHelp)
         Me.Name = "FormHelp"
         Me.Text = "Help"
     End Sub
