@@ -37,8 +37,10 @@ Friend Module Harness
             If f.GetType().Name = "MessageBoxForm" Then
                 Boxes.Add(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
                 f.Close() : Exit For
-            ElseIf f.Modal AndAlso Answers.Count > 0 Then
-                Answers.Dequeue()(f) : Exit For
+            ElseIf f.Modal Then
+                ' A dialog with no answer left is closed, so that no test hangs on it.
+                If Answers.Count > 0 Then Answers.Dequeue()(f) Else f.Close()
+                Exit For
             End If
         Next
     End Sub

@@ -1,4 +1,3 @@
-Imports System.Drawing.Imaging
 Imports Microsoft.Win32
 
 ''' <summary>One test for each job of the viewer, driven through its menus and buttons.</summary>
@@ -16,18 +15,17 @@ Public Class JobTests
 
     <Fact>
     Public Sub Licence_NumberNotMatchingNameShowsMsg2AndEnds()
-        Registry.CurrentUser.DeleteSubKeyTree(Key, False)
-        Using k = Registry.CurrentUser.CreateSubKey(Key)
-            k.SetValue("Lic", "abcdefgh|12345")
-        End Using
-        Dim p = Child("")
+        ' The child's own settings, written where Mono keeps HKCU under its home folder.
+        Dim home = Path.Combine(Dir, "home-licence")
+        Dim settings = Directory.CreateDirectory(Path.Combine(home, ".mono/registry/CurrentUser/software/daldanor inc/imagistik/settings")).FullName
+        IO.File.WriteAllText(Path.Combine(settings, "values.xml"), "<values><value name=""Lic"" type=""string"">abcdefgh|12345</value></values>")
+        Dim p = Child("", home)
         Try
             ' Load shows the box before the window, so the only window with the bare title is msg2.
             Xdo("windowactivate --sync " & Window("^Imagistik Image Viewer$") & " key Return")
             Assert.True(p.WaitForExit(30000))
         Finally
             If Not p.HasExited Then p.Kill()
-            Registry.CurrentUser.DeleteSubKeyTree(Key, False)
         End Try
     End Sub
 
