@@ -1204,8 +1204,9 @@ Public Class Form1
         VScrollBar3.SmallChange = 1
         VScrollBar3.LargeChange = 5
         ' diffthumbs moves the scroll value back by the same amount as the start, so the scroll
-        ' value matches the first page shown.
+        ' value matches the first page shown. scrolling measures its next step from there.
         VScrollBar3.Value = currentpage + diffthumbs
+        last_scroll = VScrollBar3.Value
 
         Me.Cursor = Cursors.Default
 

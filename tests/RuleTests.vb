@@ -99,7 +99,7 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub Thumbnails_StripFullNearEnd_OneStepScrollRendersOne_ClickOpensPage_MarkerFollows()
+    Public Sub Thumbnails_OneStepScrollRendersOne_ClickOpensPage_MarkerFollows_StripFullNearEnd()
         Using f = Start()
             Open(f, Tiff("strip.tif", 7))
             Dim kept = f.Page2.Image, reused = f.Page1.Image
@@ -116,6 +116,11 @@ Public Class RuleTests
             f.ButtonThumbnails.PerformClick()
             Assert.Equal(2, f.VScrollBar3.Value)
             Assert.All({f.Page1, f.Page2, f.Page3, f.Page4, f.Page5}, Sub(p) Assert.NotNull(p.Image))
+            f.VScrollBar3.Value = 0
+            Raise(f.VScrollBar3, "Scroll", New ScrollEventArgs(ScrollEventType.EndScroll, 0))
+            ' Page n is grey 40 * n: the second slot shows page 2.
+            Dim second = {f.Page1, f.Page2, f.Page3, f.Page4, f.Page5}.Single(Function(p) p.Top = 170)
+            Assert.Equal(80, CType(second.Image, Bitmap).GetPixel(5, 5).R)
         End Using
     End Sub
 
