@@ -156,7 +156,7 @@ Friend Module Harness
         If compression = 4 Then Return Enumerable.Repeat(CByte(255), size \ 8).ToArray()
         If compression = 1 Then Return Enumerable.Repeat(grey, size).ToArray()
         ' LZW: 9-bit literal codes, a Clear code before every 250 so no longer codes are needed,
-        ' and End Of Information.
+        ' and End Of Information, padded to whole bytes, an even number of them.
         Dim bits As New Text.StringBuilder
         For i = 0 To size - 1
             If i Mod 250 = 0 Then bits.Append(Convert.ToString(256, 2))
