@@ -1168,34 +1168,46 @@ Public Class Form1
         img.SelectActiveFrame(oFDimension, startpage + 0)
         Page1.Image = img.GetThumbnailImage(120, 120, Nothing, Nothing)
         Page1.Tag = 1
+        Page1.Location = p1
         System.Windows.Forms.Application.DoEvents()
 
         ' The second slot is always filled because this routine only runs for two or more pages.
-        ' Slots 3 to 5 depend on the page count.
+        ' Slots 3 to 5 depend on the page count. Each box goes back to its own slot, since a
+        ' one-page scroll may have moved it, and slots beyond the last page are parked out of view.
         img.SelectActiveFrame(oFDimension, startpage + 1)
         Page2.Image = img.GetThumbnailImage(120, 120, Nothing, Nothing)
         Page2.Tag = 2
+        Page2.Location = p2
         System.Windows.Forms.Application.DoEvents()
 
         If nrpages > 1 Then
             img.SelectActiveFrame(oFDimension, startpage + 2)
             Page3.Image = img.GetThumbnailImage(120, 120, Nothing, Nothing)
             Page3.Tag = 3
+            Page3.Location = p3
             System.Windows.Forms.Application.DoEvents()
+        Else
+            Page3.Location = p999
         End If
 
         If nrpages > 2 Then
             img.SelectActiveFrame(oFDimension, startpage + 3)
             Page4.Image = img.GetThumbnailImage(120, 120, Nothing, Nothing)
             Page4.Tag = 4
+            Page4.Location = p4
             System.Windows.Forms.Application.DoEvents()
+        Else
+            Page4.Location = p999
         End If
 
         If nrpages > 3 Then
             img.SelectActiveFrame(oFDimension, startpage + 4)
             Page5.Image = img.GetThumbnailImage(120, 120, Nothing, Nothing)
             Page5.Tag = 5
+            Page5.Location = p5
             System.Windows.Forms.Application.DoEvents()
+        Else
+            Page5.Location = p999
         End If
 
         ' With Maximum = nrpages and LargeChange 5, the highest reachable Value is nrpages - 4,
@@ -1434,6 +1446,7 @@ ex:
 
     ''' <summary>
     ''' Works out zz for the sizing mode. Mode 0 leaves the manual zoom as it is.
+    ''' Actual size sets zoom 1 and then mode 0, so a fitted JPEG's zoom is not kept.
     ''' </summary>
     Private Sub get_zz()
         Dim checked_ok As Boolean = True
@@ -1448,6 +1461,7 @@ ex:
             zz_mode = 3
         ElseIf MenuActual.Checked = checked_ok Then
             zz_mode = 0
+            zz = 1
         End If
 
         ' Fit width: a page 850 px wide at zoom 1 in an 800 px panel gives zz of about 0.94.

@@ -69,7 +69,7 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub Zoom_InOutByFourthsFitWidthFitPage_JpegOpensFitted()
+    Public Sub Zoom_InOutByFourthsFitWidthFitPage_JpegOpensFitted_NextFileAtActualSize()
         Using f = Start()
             Open(f, Tiff("zoom-rules.tif", 1))
             Assert.Equal(New Size(800, 1000), f.PictureBox2.Size)
@@ -85,6 +85,8 @@ Public Class RuleTests
             f.MenuActual.PerformClick()
             Open(f, Picture("fitted.jpg", ImageFormat.Jpeg))
             Assert.Equal(New Size(528, 660), f.PictureBox2.Size)
+            Open(f, Tiff("actual-after-jpeg.tif", 1))
+            Assert.Equal(New Size(800, 1000), f.PictureBox2.Size)
         End Using
     End Sub
 
@@ -99,7 +101,7 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub Thumbnails_OneStepScrollRendersOne_ClickOpensPage_MarkerFollows_StripFullNearEnd()
+    Public Sub Thumbnails_OneStepScrollRendersOne_ClickOpensPage_MarkerFollows_StripFullNearEnd_RebuildInOrder()
         Using f = Start()
             Open(f, Tiff("strip.tif", 7))
             Dim kept = f.Page2.Image, reused = f.Page1.Image
@@ -121,6 +123,16 @@ Public Class RuleTests
             ' Page n is grey 40 * n: the second slot shows page 2.
             Dim second = {f.Page1, f.Page2, f.Page3, f.Page4, f.Page5}.Single(Function(p) p.Top = 170)
             Assert.Equal(80, CType(second.Image, Bitmap).GetPixel(5, 5).R)
+            ' A rebuild after a one-page scroll puts each box back in its slot, top to bottom; slots
+            ' that a shorter file has no page for are out of view.
+            Dim shown = Function() {f.Page1, f.Page2, f.Page3, f.Page4, f.Page5}.Where(Function(p) p.Left < f.GroupBoxThumbnails.Width).OrderBy(Function(p) p.Top).Select(Function(p) CInt(CType(p.Image, Bitmap).GetPixel(5, 5).R))
+            f.ButtonFirstPage.PerformClick()
+            f.VScrollBar3.Value = 1
+            Raise(f.VScrollBar3, "Scroll", New ScrollEventArgs(ScrollEventType.EndScroll, 1))
+            f.ButtonThumbnails.PerformClick()
+            Assert.Equal({40, 80, 120, 160, 200}, shown())
+            Open(f, Tiff("strip-short.tif", 3))
+            Assert.Equal({40, 80, 120}, shown())
         End Using
     End Sub
 
