@@ -1161,6 +1161,10 @@ Public Class Form1
                 diffthumbs = -4 + (nrpages - startpage)
                 startpage += -4 + (nrpages - startpage)
             End If
+        Else
+            ' A file of five pages or fewer always fills the strip from its first page.
+            diffthumbs = -startpage
+            startpage = 0
         End If
 
         Me.Cursor = Cursors.WaitCursor

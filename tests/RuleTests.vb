@@ -133,6 +133,12 @@ Public Class RuleTests
             Assert.Equal({40, 80, 120, 160, 200}, shown())
             Open(f, Tiff("strip-short.tif", 3))
             Assert.Equal({40, 80, 120}, shown())
+            ' A short file's strip always starts at its first page, and a slot opens the page shown.
+            f.ButtonLastPage.PerformClick()
+            f.ButtonThumbnails.PerformClick()
+            Assert.Equal({40, 80, 120}, shown())
+            Raise(f.Page2, "Click", EventArgs.Empty)
+            Assert.EndsWith("(Page 2 of 3 pages)", f.Text)
         End Using
     End Sub
 
