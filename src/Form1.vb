@@ -154,7 +154,10 @@ Public Class Form1
         a = StrReverse(a)
         a = Mid(a, a.IndexOf("\") + 2)
         a = StrReverse(a)
-        keyHKCU.SetValue("LastDirectory", a)
+        ' A cancelled or unused open dialog leaves an empty name, which keeps the stored directory.
+        If a <> "" Then
+            keyHKCU.SetValue("LastDirectory", a)
+        End If
         a = SaveFileDialog1.FileName
         a = StrReverse(a)
         a = Mid(a, a.IndexOf("\") + 2)
@@ -183,8 +186,9 @@ Public Class Form1
         appname = rm.GetString("Title")
         screenwidth = Screen.PrimaryScreen.Bounds.Width
         screenheight = Screen.PrimaryScreen.Bounds.Height
-        ' Command() returns the whole argument string unsplit, so a single path is expected.
-        cmd = Command()
+        ' Command() returns the whole argument string unsplit, so a single path is expected. A path
+        ' with spaces comes in quotes, and they are dropped.
+        cmd = Replace(Command(), """", "")
 
         Me.Top = 0
         Me.Left = 0
@@ -455,7 +459,7 @@ Public Class Form1
             "\fs30 \cf1 \par Imagistik Image Viewer ™   \cf2 \fs20 \par \par"
             s = s & "\i Version " & Application.ProductVersion & " \i0 \par\par "
             If licensee <> "" Then
-                s = s & "Licensed to " & licensee
+                s = s & "Licensed to " & licensee & " \par "
             End If
             s = s & "For information about Imagistik please visit www.viewer-product.example \par "
             s = s & "For technical support questions (FAQs) please visit www.viewer-product.example/faq.html  \par \par "
@@ -578,14 +582,10 @@ Public Class Form1
     Private Function openfile2(ByVal filename As String)
 
         Dim thumbs_ok As Boolean = True
+        ' A refused file gives the shown image back, so the view and its state stay together.
+        Dim shownimg As Image = img
 
         On Error Resume Next
-        RichTextBoxAd.Visible = False
-        GroupBoxPages.Visible = False
-        GroupBoxThumbnails.Visible = False
-        ButtonDisableThumbs.Visible = False
-
-        currentfile = filename
         Err.Clear()
         img = Image.FromFile(filename)
         If Err.Number <> 0 Then
@@ -624,6 +624,7 @@ Public Class Form1
                         If myint = "05-00" Then
 
                             MsgBox("TIFF with LZW compression is disabled.  Will be enabled when LZW patent expires in June 2003.", MsgBoxStyle.OKOnly, rm.GetString("Title"))
+                            img = shownimg
                             Exit Function
                         End If
 
@@ -638,8 +639,18 @@ Public Class Form1
         ' GIF files are refused whatever their content.
         If img.RawFormat.Equals(System.Drawing.Imaging.ImageFormat.Gif) Then
             MsgBox("GIF with LZW compression is disabled.  Will be enabled when LZW patent expires in June 2003.", MsgBoxStyle.OKOnly, rm.GetString("Title"))
+            img = shownimg
             Exit Function
         End If
+
+        RichTextBoxAd.Visible = False
+        GroupBoxPages.Visible = False
+        GroupBoxThumbnails.Visible = False
+        ButtonDisableThumbs.Visible = False
+
+        currentfile = filename
+        ' The image shown so far is released, so its file is not kept open.
+        shownimg.Dispose()
 
         '------------------------------------------------
 
@@ -1468,15 +1479,18 @@ ex:
             zz = 1
         End If
 
-        ' Fit width: a page 850 px wide at zoom 1 in an 800 px panel gives zz of about 0.94.
+        ' Fit width: a page 850 px wide at zoom 1 in an 800 px panel gives zz of about 0.94. A page
+        ' turned a quarter is as wide as it was high.
         If zz_mode = 3 Then
             zz = 1
             pagewidth = img_w / rez_x * zz
+            If isrotated = 1 Then pagewidth = img_h / rez_y * zz
             zz = w / pagewidth
         ElseIf zz_mode = 4 Then
             zz = 1
             pageheight = img_h / rez_y * zz
             pagewidth = img_w / rez_x * zz
+            If isrotated = 1 Then pageheight = pagewidth : pagewidth = img_h / rez_y * zz
             zf = h / pageheight
             If zf < w / pagewidth Then zz = zf Else zz = w / pagewidth
         End If
@@ -1931,15 +1945,15 @@ ex:
 
     ''' <summary>
     ''' Starts the program registered for mailto links with the current file as a quoted argument.
-    ''' The command is cut right after ".exe", and quotes are removed from the file name so the
-    ''' argument stays in one piece.
+    ''' The command is cut right after ".exe", or after its closing quote when the program path is
+    ''' quoted, and quotes are removed from the file name so the argument stays in one piece.
     ''' </summary>
     Private Sub MenuEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuEmail.Click
         On Error Resume Next
         Dim cmd As String
-        Dim keyClassesRoot As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("mailto\shell\open\command", True)
+        Dim keyClassesRoot As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("mailto\shell\open\command")
         cmd = keyClassesRoot.GetValue("")
-        cmd = Mid(cmd, 1, cmd.ToLower.IndexOf(".exe") + 4) & " """ & Replace(currentfile, """", "") & """"
+        cmd = Mid(cmd, 1, cmd.ToLower.IndexOf(".exe") + IIf(cmd.StartsWith(""""), 5, 4)) & " """ & Replace(currentfile, """", "") & """"
         result = Shell(cmd, AppWinStyle.NormalFocus, False)
     End Sub
 

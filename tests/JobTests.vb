@@ -44,10 +44,11 @@ Public Class JobTests
 
     <Fact>
     Public Sub CommandLine_OpensTheFile()
-        Dim file = Tiff("command-line.tif", 2)
+        ' A path with spaces comes in quotes.
+        Dim file = Tiff("command line.tif", 2)
         Dim p = Child("""" & file & """", Directory.CreateDirectory(Path.Combine(Dir, "home-cmd")).FullName)
         Try
-            Assert.NotEqual("", Window("command-line.tif  \(Page 1 of 2 pages\)"))
+            Assert.NotEqual("", Window("command line.tif  \(Page 1 of 2 pages\)"))
         Finally
             p.Kill()
         End Try
@@ -176,10 +177,22 @@ Public Class JobTests
     Public Sub Email_StartsTheMailProgramWithTheFile()
         Dim file = Tiff("mail-" & Guid.NewGuid().ToString("N") & ".tif", 1)
         Dim outbox = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "mail-outbox.txt")
+        Dim sent = Function() If(IO.File.Exists(outbox), IO.File.ReadAllLines(outbox).Count(Function(l) l.EndsWith(file & " (" & New FileInfo(file).Length & " bytes)")), 0)
         Using f = Start()
             Open(f, file)
             f.MenuEmail.PerformClick()
-            Assert.True(Wait(Function() IO.File.Exists(outbox) AndAlso IO.File.ReadAllText(outbox).Contains(file & " (" & New FileInfo(file).Length & " bytes)")))
+            Assert.True(Wait(Function() sent() = 1))
+            ' A program path in quotes, as one with spaces is registered, starts the same way.
+            Using k = Registry.ClassesRoot.OpenSubKey("mailto\shell\open\command", True)
+                Dim registered As String = k.GetValue("")
+                k.SetValue("", """" & registered.Replace(".exe ", ".exe"" "))
+                Try
+                    f.MenuEmail.PerformClick()
+                    Assert.True(Wait(Function() sent() = 2))
+                Finally
+                    k.SetValue("", registered)
+                End Try
+            End Using
         End Using
     End Sub
 

@@ -8,14 +8,15 @@ Public Class RuleTests
 
     <Fact>
     Public Sub Refusals_LzwTiffAndGifKeepTheShownFile_UnreadableFileGivesMsg3()
-        Dim shown = Tiff("shown.tif", 1), junk = Path.Combine(Dir, "junk.tif")
+        Dim shown = Tiff("shown.tif", 2), junk = Path.Combine(Dir, "junk.tif")
         IO.File.WriteAllText(junk, "not an image")
         Using f = Start()
             Open(f, shown)
             Open(f, Tiff("lzw.tif", 1, 5, 16, 16))
             Open(f, Picture("refused.gif", ImageFormat.Gif))
-            Assert.Equal("Imagistik Image Viewer  " & shown, f.Text)
             Open(f, junk)
+            Assert.Equal("Imagistik Image Viewer  " & shown & "  (Page 1 of 2 pages)", f.Text)
+            Assert.True(f.GroupBoxPages.Visible And f.GroupBoxThumbnails.Visible)
             Assert.Equal({"TIFF with LZW compression is disabled.  Will be enabled when LZW patent expires in June 2003.",
                           "GIF with LZW compression is disabled.  Will be enabled when LZW patent expires in June 2003.",
                           "The file cannot be opened.  (" & junk & ")"}, Boxes)
@@ -91,12 +92,16 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub Rotate_SecondQuarterTurnBringsSizesBack()
+    Public Sub Rotate_SecondQuarterTurnBringsSizesBack_TurnedPageFitsWidth()
         Using f = Start()
             Open(f, Tiff("rotate-back.tif", 1))
             f.MenuRotate270.PerformClick()
             f.MenuRotate270.PerformClick()
             Assert.Equal(New Size(800, 1000), f.PictureBox2.Size)
+            ' A page turned a quarter fits its height, now its width, to the panel's width.
+            f.MenuRotate90.PerformClick()
+            f.MenuWidth.PerformClick()
+            Assert.Equal(New Size(f.Panel1.Width, 528), f.PictureBox2.Size)
         End Using
     End Sub
 
@@ -185,15 +190,13 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub Info_NamesTiffCompression()
+    Public Sub Info_NamesTiffCompressionOfTheShownFileAfterARefusal()
         Using f = Start()
             Open(f, Tiff("plain.tif", 1))
-            f.MenuInfo.PerformClick()
-            ' An LZW file is refused, but it is the image that Info then describes.
+            ' An LZW file is refused, and Info still describes the shown file.
             Open(f, Tiff("lzw-info.tif", 1, 5, 16, 16))
             f.MenuInfo.PerformClick()
-            Assert.StartsWith("TIFF Uncompressed" & vbCrLf, Boxes(0))
-            Assert.StartsWith("TIFF LZW" & vbCrLf, Boxes(2))
+            Assert.StartsWith("TIFF Uncompressed" & vbCrLf, Boxes(1))
         End Using
     End Sub
 End Class
