@@ -103,7 +103,7 @@ Public Class Form1
     ''' The command-line file is opened here rather than in Load so the form is already shown. cmd
     ''' is cleared so this runs once, and only while no file is open.
     ''' </summary>
-    Private Sub Form1_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub Form1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         On Error Resume Next
         If currentfile = "" And cmd <> "" Then
             recentfile_off = 0
@@ -123,7 +123,7 @@ Public Class Form1
     ''' three files give "a*b*c*". Form1_Load splits on "*" and skips the empty piece after the last
     ''' star.
     ''' </summary>
-    Private Sub Form1_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub Form1_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         On Error Resume Next
         Dim a, listfiles As String
         Dim i As Integer
@@ -1061,7 +1061,7 @@ Public Class Form1
     ''' Ends a drag: the rectangle's offset is kept for the next drag, and a result below 1 is
     ''' snapped to 0 along with its scroll bar.
     ''' </summary>
-    Private Sub PictureBox1_Mouseup(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseUp
+    Private Sub PictureBox1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseUp
         On Error Resume Next
 
         xx2 = e.X - xx + xx2
@@ -1446,13 +1446,13 @@ ex:
     ''' Tag minus 1 is the slot's offset from the first page shown. Setting the combo text to a
     ''' listed page number selects that item, which raises SelectedIndexChanged and opens the page.
     ''' </summary>
-    Private Sub Page1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Page1.Click, Page2.Click, Page3.Click, Page4.Click, Page5.Click
+    Private Sub Page_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Page1.Click, Page2.Click, Page3.Click, Page4.Click, Page5.Click
         On Error Resume Next
         Dim i As Integer = sender.tag - 1
         ComboBoxPages.Text = VScrollBar3.Value + i + 1
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOpen.Click
+    Private Sub ButtonOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOpen.Click
         On Error Resume Next
 
         openfile()
@@ -1531,7 +1531,7 @@ ex:
 
     End Function
 
-    Private Sub MenuItems_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuRecent1.Click, MenuRecent2.Click, MenuRecent3.Click, MenuRecent4.Click, MenuRecent5.Click
+    Private Sub MenuRecent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuRecent1.Click, MenuRecent2.Click, MenuRecent3.Click, MenuRecent4.Click, MenuRecent5.Click
         result = openfile2(sender.text)
     End Sub
 
@@ -1721,11 +1721,11 @@ ex:
         printimage()
     End Sub
 
-    Private Sub MenuRotate90_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuRotate90.Click
+    Private Sub MenuRotate90_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuRotate90.Click
         result = RotateImage(90)
     End Sub
 
-    Private Sub MenuRotate270_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuRotate270.Click
+    Private Sub MenuRotate270_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuRotate270.Click
         result = RotateImage(270)
     End Sub
 
@@ -1913,13 +1913,13 @@ ex:
     ''' Draws the overview rectangle again after every repaint because CreateGraphics output is not
     ''' kept.
     ''' </summary>
-    Private Sub Picturebox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
+    Private Sub PictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
         On Error Resume Next
         If sq = 0 Then Exit Sub
         g.DrawRectangle(P, R)
     End Sub
 
-    Private Sub MenuDisableThumbs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuEnableThumbs.Click
+    Private Sub MenuEnableThumbs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuEnableThumbs.Click
         On Error Resume Next
         If MenuEnableThumbs.Checked = False Then
             MenuEnableThumbs.Checked = True
@@ -1937,7 +1937,7 @@ ex:
         End If
     End Sub
 
-    Private Sub RichTextBoxad_LinkClicked(ByVal sender As System.Object, _
+    Private Sub RichTextBoxAd_LinkClicked(ByVal sender As System.Object, _
     ByVal e As System.Windows.Forms.LinkClickedEventArgs) _
     Handles RichTextBoxAd.LinkClicked
         System.Diagnostics.Process.Start(e.LinkText)
@@ -1976,7 +1976,7 @@ ex:
         createthumbnails(currentpage)
     End Sub
 
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuPDF.Click, ButtonPDF.Click
+    Private Sub MenuPDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuPDF.Click, ButtonPDF.Click
         On Error Resume Next
         Dim trgb_pdf As Integer
         Dim rete As Integer = 0
