@@ -535,8 +535,6 @@ Public Class Form1
     ''' </summary>
     Private Function openpage(ByVal pagenr As Integer)
 
-        Dim thumbs_ok As Boolean = True
-
         On Error Resume Next
         If pagenr < 0 Or pagenr > nrpages Then Exit Function
         currentpage = pagenr
@@ -560,7 +558,7 @@ Public Class Form1
 
         Me.Text = appname & "  " & currentfile & "  (" & txt_p & " " & CStr(pagenr + 1) & " " & txt_of & " " & CStr(nrpages + 1) & " " & txt_pp & ")"
 
-        If GroupBoxThumbnails.Enabled = thumbs_ok And GroupBoxThumbnails.Visible = thumbs_ok And thumbsshown = 1 Then
+        If GroupBoxThumbnails.Enabled And GroupBoxThumbnails.Visible And thumbsshown = 1 Then
             ' The marker slot is the page minus the first page shown in the strip, so it runs from
             ' 0 to 4. A page outside the strip leaves the marker where it was. Slots are found by
             ' position, since a one-page scroll moves the thumbnails between them.
@@ -581,7 +579,6 @@ Public Class Form1
     ''' </summary>
     Private Function openfile2(ByVal filename As String)
 
-        Dim thumbs_ok As Boolean = True
         ' A refused file gives the shown image back, so the view and its state stay together.
         Dim shownimg As Image = img
 
@@ -730,7 +727,7 @@ Public Class Form1
             Page4.Enabled = True
             Page5.Enabled = True
             MenuPages.Enabled = True
-            If MenuEnableThumbs.Checked = thumbs_ok Then
+            If MenuEnableThumbs.Checked Then
                 GroupBoxThumbnails.Visible = True
                 ButtonDisableThumbs.Visible = True
                 createthumbnails(0)
@@ -1096,8 +1093,8 @@ Public Class Form1
         If x < 1 Then x = 1
         If y < 1 Then y = 1
 
-        If x > thumb_w - (sq1 + 0) Then x = thumb_w - (sq1 + 0)
-        If y > thumb_h - (sq2 + 0) Then y = thumb_h - (sq2 - 0)
+        If x > thumb_w - sq1 Then x = thumb_w - sq1
+        If y > thumb_h - sq2 Then y = thumb_h - sq2
 
         ' Refresh clears the previous rectangle before the new one is drawn.
         PictureBox1.Refresh()
@@ -1180,7 +1177,7 @@ Public Class Form1
 
         Me.Cursor = Cursors.WaitCursor
 
-        img.SelectActiveFrame(oFDimension, startpage + 0)
+        img.SelectActiveFrame(oFDimension, startpage)
         Page1.Image = img.GetThumbnailImage(120, 120, Nothing, Nothing)
         Page1.Tag = 1
         Page1.Location = p1
@@ -1295,15 +1292,15 @@ Public Class Form1
                 System.Windows.Forms.Application.DoEvents()
 
                 If Page1.Tag = 6 Then
-                    Page1.Tag = 1 : img.SelectActiveFrame(oFDimension, s + 0) : Page1.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
+                    Page1.Tag = 1 : img.SelectActiveFrame(oFDimension, s) : Page1.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
                 ElseIf Page2.Tag = 6 Then
-                    Page2.Tag = 1 : img.SelectActiveFrame(oFDimension, s + 0) : Page2.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
+                    Page2.Tag = 1 : img.SelectActiveFrame(oFDimension, s) : Page2.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
                 ElseIf Page3.Tag = 6 Then
-                    Page3.Tag = 1 : img.SelectActiveFrame(oFDimension, s + 0) : Page3.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
+                    Page3.Tag = 1 : img.SelectActiveFrame(oFDimension, s) : Page3.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
                 ElseIf Page4.Tag = 6 Then
-                    Page4.Tag = 1 : img.SelectActiveFrame(oFDimension, s + 0) : Page4.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
+                    Page4.Tag = 1 : img.SelectActiveFrame(oFDimension, s) : Page4.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
                 ElseIf Page5.Tag = 6 Then
-                    Page5.Tag = 1 : img.SelectActiveFrame(oFDimension, s + 0) : Page5.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
+                    Page5.Tag = 1 : img.SelectActiveFrame(oFDimension, s) : Page5.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
                 End If
 
             End If
@@ -1373,8 +1370,8 @@ Public Class Form1
 
             Me.Cursor = Cursors.WaitCursor
 
-            If s + 0 <= nrpages Then
-                img.SelectActiveFrame(oFDimension, s + 0)
+            If s <= nrpages Then
+                img.SelectActiveFrame(oFDimension, s)
                 Page1.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing)
                 Page1.Location = p1
                 Page1.Tag = 1
@@ -1464,17 +1461,16 @@ ex:
     ''' Actual size sets zoom 1 and then mode 0, so a fitted JPEG's zoom is not kept.
     ''' </summary>
     Private Sub get_zz()
-        Dim checked_ok As Boolean = True
         Dim pageheight, pagewidth, zf As Single
         On Error Resume Next
         If zz_mode = 0 Then Exit Sub
         If zz_mode = 1 And display2fit = 1 Then
             zz_mode = 4
-        ElseIf MenuFit.Checked = checked_ok Then
+        ElseIf MenuFit.Checked Then
             zz_mode = 4
-        ElseIf MenuWidth.Checked = checked_ok Then
+        ElseIf MenuWidth.Checked Then
             zz_mode = 3
-        ElseIf MenuActual.Checked = checked_ok Then
+        ElseIf MenuActual.Checked Then
             zz_mode = 0
             zz = 1
         End If
@@ -1880,7 +1876,7 @@ ex:
         Dim i As Integer
         ' Non-numeric input fails the Integer conversion, and i stays 0, so nothing happens.
         i = InputBox(rm.GetString("EnterPage"))
-        If Val(i) > 0 Then
+        If i > 0 Then
             ComboBoxPages.Text = CStr(i)
             clearthumbs()
         End If
