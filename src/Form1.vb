@@ -613,12 +613,12 @@ Public Class Form1
                 ' 259 is the TIFF Compression tag. Value 5, stored little-endian, reads "05-00"
                 ' and means LZW, and such files are refused.
                 If propitem(i).Id = 259 Then
-                    Dim myint As String
-                    myint = System.BitConverter.ToString(propitem(i).Value)
+                    Dim compression As String
+                    compression = System.BitConverter.ToString(propitem(i).Value)
 
-                    If myint <> "" Then
+                    If compression <> "" Then
 
-                        If myint = "05-00" Then
+                        If compression = "05-00" Then
 
                             MsgBox("TIFF with LZW compression is disabled.  Will be enabled when LZW patent expires in June 2003.", MsgBoxStyle.OKOnly, rm.GetString("Title"))
                             img = shownimg
@@ -1251,7 +1251,7 @@ Public Class Form1
     Private Function scrolling(ByVal s As Integer)
         On Error Resume Next
 
-        Dim withit As Integer = Page1.Width
+        Dim thumbwidth As Integer = Page1.Width
 
         If s - last_scroll = 1 Or s - last_scroll = -1 Then
 
@@ -1269,15 +1269,15 @@ Public Class Form1
                 System.Windows.Forms.Application.DoEvents()
 
                 If Page1.Tag = 0 Then
-                    Page1.Tag = 5 : img.SelectActiveFrame(oFDimension, s + 4) : Page1.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
+                    Page1.Tag = 5 : img.SelectActiveFrame(oFDimension, s + 4) : Page1.Image = img.GetThumbnailImage(thumbwidth, thumbwidth, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
                 ElseIf Page2.Tag = 0 Then
-                    Page2.Tag = 5 : img.SelectActiveFrame(oFDimension, s + 4) : Page2.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
+                    Page2.Tag = 5 : img.SelectActiveFrame(oFDimension, s + 4) : Page2.Image = img.GetThumbnailImage(thumbwidth, thumbwidth, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
                 ElseIf Page3.Tag = 0 Then
-                    Page3.Tag = 5 : img.SelectActiveFrame(oFDimension, s + 4) : Page3.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
+                    Page3.Tag = 5 : img.SelectActiveFrame(oFDimension, s + 4) : Page3.Image = img.GetThumbnailImage(thumbwidth, thumbwidth, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
                 ElseIf Page4.Tag = 0 Then
-                    Page4.Tag = 5 : img.SelectActiveFrame(oFDimension, s + 4) : Page4.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
+                    Page4.Tag = 5 : img.SelectActiveFrame(oFDimension, s + 4) : Page4.Image = img.GetThumbnailImage(thumbwidth, thumbwidth, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
                 ElseIf Page5.Tag = 0 Then
-                    Page5.Tag = 5 : img.SelectActiveFrame(oFDimension, s + 4) : Page5.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
+                    Page5.Tag = 5 : img.SelectActiveFrame(oFDimension, s + 4) : Page5.Image = img.GetThumbnailImage(thumbwidth, thumbwidth, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
                 End If
 
             ElseIf s - last_scroll = -1 Then
@@ -1292,15 +1292,15 @@ Public Class Form1
                 System.Windows.Forms.Application.DoEvents()
 
                 If Page1.Tag = 6 Then
-                    Page1.Tag = 1 : img.SelectActiveFrame(oFDimension, s) : Page1.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
+                    Page1.Tag = 1 : img.SelectActiveFrame(oFDimension, s) : Page1.Image = img.GetThumbnailImage(thumbwidth, thumbwidth, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
                 ElseIf Page2.Tag = 6 Then
-                    Page2.Tag = 1 : img.SelectActiveFrame(oFDimension, s) : Page2.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
+                    Page2.Tag = 1 : img.SelectActiveFrame(oFDimension, s) : Page2.Image = img.GetThumbnailImage(thumbwidth, thumbwidth, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
                 ElseIf Page3.Tag = 6 Then
-                    Page3.Tag = 1 : img.SelectActiveFrame(oFDimension, s) : Page3.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
+                    Page3.Tag = 1 : img.SelectActiveFrame(oFDimension, s) : Page3.Image = img.GetThumbnailImage(thumbwidth, thumbwidth, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
                 ElseIf Page4.Tag = 6 Then
-                    Page4.Tag = 1 : img.SelectActiveFrame(oFDimension, s) : Page4.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
+                    Page4.Tag = 1 : img.SelectActiveFrame(oFDimension, s) : Page4.Image = img.GetThumbnailImage(thumbwidth, thumbwidth, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
                 ElseIf Page5.Tag = 6 Then
-                    Page5.Tag = 1 : img.SelectActiveFrame(oFDimension, s) : Page5.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
+                    Page5.Tag = 1 : img.SelectActiveFrame(oFDimension, s) : Page5.Image = img.GetThumbnailImage(thumbwidth, thumbwidth, Nothing, Nothing) : System.Windows.Forms.Application.DoEvents()
                 End If
 
             End If
@@ -1372,7 +1372,7 @@ Public Class Form1
 
             If s <= nrpages Then
                 img.SelectActiveFrame(oFDimension, s)
-                Page1.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing)
+                Page1.Image = img.GetThumbnailImage(thumbwidth, thumbwidth, Nothing, Nothing)
                 Page1.Location = p1
                 Page1.Tag = 1
             Else
@@ -1382,7 +1382,7 @@ Public Class Form1
 
             If s + 1 <= nrpages Then
                 img.SelectActiveFrame(oFDimension, s + 1)
-                Page2.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing)
+                Page2.Image = img.GetThumbnailImage(thumbwidth, thumbwidth, Nothing, Nothing)
                 Page2.Location = p2
                 Page2.Tag = 2
             Else
@@ -1391,7 +1391,7 @@ Public Class Form1
 
             If s + 2 <= nrpages Then
                 img.SelectActiveFrame(oFDimension, s + 2)
-                Page3.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing)
+                Page3.Image = img.GetThumbnailImage(thumbwidth, thumbwidth, Nothing, Nothing)
                 Page3.Location = p3
                 Page3.Tag = 3
             Else
@@ -1400,7 +1400,7 @@ Public Class Form1
 
             If s + 3 <= nrpages Then
                 img.SelectActiveFrame(oFDimension, s + 3)
-                Page4.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing)
+                Page4.Image = img.GetThumbnailImage(thumbwidth, thumbwidth, Nothing, Nothing)
                 Page4.Location = p4
                 Page4.Tag = 4
             Else
@@ -1409,7 +1409,7 @@ Public Class Form1
 
             If s + 4 <= nrpages Then
                 img.SelectActiveFrame(oFDimension, s + 4)
-                Page5.Image = img.GetThumbnailImage(withit, withit, Nothing, Nothing)
+                Page5.Image = img.GetThumbnailImage(thumbwidth, thumbwidth, Nothing, Nothing)
                 Page5.Location = p5
                 Page5.Tag = 5
             Else
@@ -2035,28 +2035,28 @@ ex:
                 For i = 0 To propitem.Length - 1
 
                     If propitem(i).Id = 259 Then
-                        Dim myint As String
-                        myint = System.BitConverter.ToString(propitem(i).Value)
+                        Dim compression As String
+                        compression = System.BitConverter.ToString(propitem(i).Value)
 
-                        If myint <> "" Then
+                        If compression <> "" Then
 
-                            If Mid(myint, 1, 2) = "04" Then
+                            If Mid(compression, 1, 2) = "04" Then
 
                                 type = "TIFF Group 4"
 
-                            ElseIf Mid(myint, 1, 2) = "03" Then
+                            ElseIf Mid(compression, 1, 2) = "03" Then
 
                                 type = "TIFF Group 3"
 
-                            ElseIf Mid(myint, 1, 2) = "01" Then
+                            ElseIf Mid(compression, 1, 2) = "01" Then
 
                                 type = "TIFF Uncompressed"
 
-                            ElseIf myint = "05-00" Then
+                            ElseIf compression = "05-00" Then
 
                                 type = "TIFF LZW"
 
-                            ElseIf myint = "05-80" Then
+                            ElseIf compression = "05-80" Then
                                 type = "TIFF Packbits"
 
                             End If
@@ -2085,15 +2085,15 @@ ex:
             type = "ICON"
         End If
 
-        Dim com, sol, pxfm, exc As String
+        Dim detailstext, sizetext, resolutiontext, formattext As String
 
-        sol = rm.GetString("Size") & ": " & CStr(img.Width) & "x" & CStr(img.Height) & " pixels"
-        pxfm = rm.GetString("Resolution") & ": " & CStr(img.HorizontalResolution) & "x" & CStr(img.VerticalResolution)
-        exc = rm.GetString("PixelFormat") & ": " & img.PixelFormat.ToString
-        com = rm.GetString("MoreDetails") & vbCrLf & " www.software-maker.example/tiff_tags.html"
+        sizetext = rm.GetString("Size") & ": " & CStr(img.Width) & "x" & CStr(img.Height) & " pixels"
+        resolutiontext = rm.GetString("Resolution") & ": " & CStr(img.HorizontalResolution) & "x" & CStr(img.VerticalResolution)
+        formattext = rm.GetString("PixelFormat") & ": " & img.PixelFormat.ToString
+        detailstext = rm.GetString("MoreDetails") & vbCrLf & " www.software-maker.example/tiff_tags.html"
 
 
-        MsgBox(type & vbCrLf & sol & vbCrLf & pxfm & vbCrLf & exc & vbCrLf & vbCrLf & com, MsgBoxStyle.OKOnly, rm.GetString("Title"))
+        MsgBox(type & vbCrLf & sizetext & vbCrLf & resolutiontext & vbCrLf & formattext & vbCrLf & vbCrLf & detailstext, MsgBoxStyle.OKOnly, rm.GetString("Title"))
     End Sub
 
 End Class
