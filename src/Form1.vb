@@ -29,10 +29,6 @@ Public Class Form1
     ''' and sq2 are the drawn width and height.
     ''' </summary>
     Private sq, sq1, sq2 As Integer
-    ''' <summary>
-    ''' Current display zoom. 1 means the page is shown at its pixel size divided by resolution/100.
-    ''' </summary>
-    Private z As Single
     Private result As Integer
     ''' <summary>
     ''' rat and rat2 turn thumbnail pixels into display pixels horizontally and vertically.
@@ -48,9 +44,11 @@ Public Class Form1
     Private currentpage As Integer
     Private currentfile As String
     Private oFDimension As System.Drawing.Imaging.FrameDimension
-    Private lastscroll As Integer
     Private last_scroll As Integer
     Private w, h, img_w, img_h As Integer
+    ''' <summary>
+    ''' Current display zoom. 1 means the page is shown at its pixel size divided by resolution/100.
+    ''' </summary>
     Private zz As Single
     ''' <summary>
     ''' 0 keeps zz as the user last zoomed it. -1 makes get_zz read the menu checks. 3 is fit width,
